@@ -348,17 +348,16 @@ Public Class Form1
                                                 FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                     ' Shell resolves this relative path against the current working directory,
                     ' while the existence check above uses BaseDirectory. Both name the same file
-                    ' only when the working directory is the application folder.
-                    Shell("Resources\Event_Compiler_2.01b.exe", AppWinStyle.Hide) 'This compiles the Event and Saves it to the chosen SaveState, which is committed to memory before the (potential) fix.
+                    ' only when the working directory is the application folder. Shell waits for
+                    ' the compiler, so the save state holds the event before the copies go.
+                    Shell("Resources/Event_Compiler_2.01b.exe", AppWinStyle.Hide, True) 'This compiles the Event and Saves it to the chosen SaveState, which is committed to memory before the (potential) fix.
                     If CommentFix Then
                         RichTextBox1.Text = RichTextBox1.Text.Replace("//Offset(x", "Offset(x")
                         CommentFix = False
                     End If
                     My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "\Resources\" & SaveStateLoaded, FileIO.UIOption.OnlyErrorDialogs,
                                                   FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
-                    ' Windows file names are case-insensitive, so "Event.txt" is the "event.txt"
-                    ' written above.
-                    My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "\Resources\Event.txt", FileIO.UIOption.OnlyErrorDialogs,
+                    My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "\Resources\event.txt", FileIO.UIOption.OnlyErrorDialogs,
                                                   FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                     MsgBox("Event Compiled Successfully to Save State!", , "EasyVent Editor Super Perfect 2.0 by PelriLio")
                 Else
@@ -753,7 +752,7 @@ Public Class Form1
         If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Event Instruction Viewer.exe") Then
             ' The Integer 0 is converted to the string "0" and passed as the command-line
             ' argument.
-            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Event Instruction Viewer.exe", 0)
+            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "Resources/EasyVent Editor Super Perfect 2.0 - Event Instruction Viewer.exe", 0)
         Else
             MsgBox("EasyVent Editor Super Perfect 2.0 - Event Instruction Viewer.exe is missing! Cannot launch!", , "EasyVent Editor Super Perfect 2.0 by PelriLio")
         End If
@@ -761,7 +760,7 @@ Public Class Form1
 
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click 'This loads EVSP 2.0 - Camera Generator
         If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Camera Generator.exe") Then
-            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Camera Generator.exe", 0)
+            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "Resources/EasyVent Editor Super Perfect 2.0 - Camera Generator.exe", 0)
         Else
             MsgBox("EasyVent Editor Super Perfect 2.0 - Camera Generator.exe is missing! Cannot launch!", , "EasyVent Editor Super Perfect 2.0 by PelriLio")
         End If
@@ -769,7 +768,7 @@ Public Class Form1
 
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click 'This loads EVSP 2.0 - Map Viewer
         If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Map Viewer.exe") Then
-            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Map Viewer.exe", 0)
+            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "Resources/EasyVent Editor Super Perfect 2.0 - Map Viewer.exe", 0)
         Else
             MsgBox("EasyVent Editor Super Perfect 2.0 - Map Viewer.exe is missing! Cannot launch!", , "EasyVent Editor Super Perfect 2.0 by PelriLio")
         End If
@@ -777,7 +776,7 @@ Public Class Form1
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click 'This loads EVSP 2.0 - SpriteMove Generator
         If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - SpriteMove Generator.exe") Then
-            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - SpriteMove Generator.exe", 0)
+            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "Resources/EasyVent Editor Super Perfect 2.0 - SpriteMove Generator.exe", 0)
         Else
             MsgBox("EasyVent Editor Super Perfect 2.0 - SpriteMove Generator.exe is missing! Cannot launch!", , "EasyVent Editor Super Perfect 2.0 by PelriLio")
         End If
@@ -785,7 +784,7 @@ Public Class Form1
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click 'This loads EVSP 2.0 - Batch Offset Writer
         If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Batch Offset Writer.exe") Then
-            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "\Resources\EasyVent Editor Super Perfect 2.0 - Batch Offset Writer.exe", 0)
+            Process.Start(AppDomain.CurrentDomain.BaseDirectory & "Resources/EasyVent Editor Super Perfect 2.0 - Batch Offset Writer.exe", 0)
         Else
             MsgBox("EasyVent Editor Super Perfect 2.0 - Batch Offset Writer.exe is missing! Cannot launch!", , "EasyVent Editor Super Perfect 2.0 by PelriLio")
         End If
@@ -1221,6 +1220,12 @@ Public Class Form1
 
     Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
         RichTextBox1.Redo()
+    End Sub
+
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click 'This closes the program after the same confirmation as Ctrl+L.
+        If MsgBox("Are you sure you want to close EasyVent Editor Super Perfect 2.0?", MsgBoxStyle.YesNo, "EasyVent Editor Super Perfect 2.0 by PelriLio") = MsgBoxResult.Yes Then
+            Close()
+        End If
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click

@@ -196,6 +196,22 @@ Public Class Form2
         End If
     End Sub
 
+    ''' <summary>
+    ''' Refills the folder list as Form2_Load does. DirectoryChosen is kept only while that folder is
+    ''' still listed.
+    ''' </summary>
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ComboBox1.Items.Clear()
+        Dim DoNothing As Boolean = True
+        Dim Directories As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
+        For Each Directory As String In Directories
+            Directory = Directory.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            If Directory <> "Final Fantasy Tactics - PSX" And Directory <> "Final Fantasy Tactics - Complete" And Directory <> "Final Fantasy Tactics - The Lion War" Then ComboBox1.Items.Add(Directory)
+            If Directory = DirectoryChosen Then DoNothing = False
+        Next
+        If DoNothing = True Then DirectoryChosen = ""
+    End Sub
+
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         ComboBox2.Items.Clear()
         Dim DoNothing As Boolean = True

@@ -68,7 +68,7 @@ Public Class Form4
                         If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\TEST.EVT") Then
                             My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory & "TEST.EVT", AppDomain.CurrentDomain.BaseDirectory & "\Resources\TEST.EVT", FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                         End If
-                        Shell("Resources\Event_Compiler_2.01b.exe", AppWinStyle.Hide, False, -1)
+                        Shell("Resources/Event_Compiler_2.01b.exe", AppWinStyle.Hide, True, -1)
                         ' TEST.EVT is copied back over the chosen file, then both temporary files
                         ' are deleted.
                         My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory & "TEST.EVT", AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\" & EVTChosen & ".EVT", FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)

@@ -120,8 +120,9 @@ Public Class Form5
                             writer.Write(Command)
                             writer.Close()
                             ' Each script goes through Resources\event.txt. The compiler path is
-                            ' relative, so it resolves against the working directory.
-                            Shell("Resources\Event_Compiler_2.01b.exe", AppWinStyle.Hide)
+                            ' relative, so it resolves against the working directory. Shell waits,
+                            ' so each script is compiled before the next one is written.
+                            Shell("Resources/Event_Compiler_2.01b.exe", AppWinStyle.Hide, True)
                         End If
                     Next
                     ' Copies the compiled working copy back to the chosen .EVT, then removes
