@@ -11,7 +11,7 @@ Public Class Form1
         ' the Resources fallback. Only the first one found is listed.
         If IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\") Then
             For Each foundDirectory As String In IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\")
-                foundDirectory = foundDirectory.Replace(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\", "")
+                foundDirectory = IO.Path.GetFileName(foundDirectory)
                 ' These three folders are never offered for batch writing.
                 If foundDirectory <> "Final Fantasy Tactics - PSX" And foundDirectory <> "Final Fantasy Tactics - Complete" And foundDirectory <> "Final Fantasy Tactics - The Lion War" Then
                     ComboBox1.Items.Add(foundDirectory)
@@ -24,7 +24,7 @@ Public Class Form1
             Next
         ElseIf IO.Directory.Exists(IO.Directory.GetCurrentDirectory + "\Event Directories\") Then
             For Each foundDirectory As String In IO.Directory.GetDirectories(IO.Directory.GetCurrentDirectory + "\Event Directories\")
-                foundDirectory = foundDirectory.Replace(IO.Directory.GetCurrentDirectory + "\Event Directories\", "")
+                foundDirectory = IO.Path.GetFileName(foundDirectory)
                 If foundDirectory <> "Final Fantasy Tactics - PSX" And foundDirectory <> "Final Fantasy Tactics - Complete" And foundDirectory <> "Final Fantasy Tactics - The Lion War" Then
                     ComboBox1.Items.Add(foundDirectory)
                 End If
@@ -235,7 +235,7 @@ Public Class Form1
         Dim removeFlag As Boolean = True
         If IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\") Then
             For Each foundDirectory As String In IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\")
-                foundDirectory = foundDirectory.Replace(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\", "")
+                foundDirectory = IO.Path.GetFileName(foundDirectory)
                 If foundDirectory <> "Final Fantasy Tactics - PSX" And foundDirectory <> "Final Fantasy Tactics - Complete" And foundDirectory <> "Final Fantasy Tactics - The Lion War" Then
                     ComboBox1.Items.Add(foundDirectory)
                 End If
@@ -245,7 +245,7 @@ Public Class Form1
             Next
         ElseIf IO.Directory.Exists(IO.Directory.GetCurrentDirectory + "\Event Directories\") Then
             For Each foundDirectory As String In IO.Directory.GetDirectories(IO.Directory.GetCurrentDirectory + "\Event Directories\")
-                foundDirectory = foundDirectory.Replace(IO.Directory.GetCurrentDirectory + "\Event Directories\", "")
+                foundDirectory = IO.Path.GetFileName(foundDirectory)
                 If foundDirectory <> "Final Fantasy Tactics - PSX" And foundDirectory <> "Final Fantasy Tactics - Complete" And foundDirectory <> "Final Fantasy Tactics - The Lion War" Then
                     ComboBox1.Items.Add(foundDirectory)
                 End If

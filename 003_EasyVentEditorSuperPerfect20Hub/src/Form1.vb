@@ -32,9 +32,8 @@ Public Class Form1
         ' must be present before start-up.
         Dim AV As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\") 'This reads all directories from the \Event Directories\ folder
         For Each Folder In AV
-            ' Stripping the same prefix string that was passed to GetDirectories leaves only the
-            ' folder name. This relies on the returned paths starting with exactly that string.
-            Folder = Folder.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            ' GetFileName leaves only the folder name, whichever separator the returned paths use.
+            Folder = IO.Path.GetFileName(Folder)
             ComboBox1.Items.Add(Folder)
         Next 'This makes the directories appear in the chosen dropdown
         ComboBox2.Items.Clear() 'This clears the Event dropdown to remove any mishmash events that should not be displayed.
@@ -197,7 +196,7 @@ Public Class Form1
         ComboBox1.Items.Clear() 'Clears the Folder dropdown before refreshing the items
         Dim AV As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\") 'This gets Event Folders
         For Each Folder In AV
-            Folder = Folder.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "") 'This line gets rid of the fluff so the Folder can be read properly
+            Folder = IO.Path.GetFileName(Folder) 'This line gets rid of the fluff so the Folder can be read properly
             ComboBox1.Items.Add(Folder) 'This adds the Folder to the dropdown
             If Folder = DirectoryChosen Then
                 CheckDirectory = False

@@ -8,9 +8,8 @@ Public Class Form2
         ComboBox1.Items.Clear()
         Dim Directories As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each Directory As String In Directories
-            ' This prefix must match the one used in GetDirectories, or full paths would be
-            ' listed.
-            Directory = Directory.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            ' Only the folder name is listed, not the full path.
+            Directory = IO.Path.GetFileName(Directory)
             ' These folders are never offered as save targets.
             If Directory <> "Final Fantasy Tactics - PSX" And Directory <> "Final Fantasy Tactics - Complete" And Directory <> "Final Fantasy Tactics - The Lion War" Then ComboBox1.Items.Add(Directory)
         Next
@@ -205,7 +204,7 @@ Public Class Form2
         Dim DoNothing As Boolean = True
         Dim Directories As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each Directory As String In Directories
-            Directory = Directory.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            Directory = IO.Path.GetFileName(Directory)
             If Directory <> "Final Fantasy Tactics - PSX" And Directory <> "Final Fantasy Tactics - Complete" And Directory <> "Final Fantasy Tactics - The Lion War" Then ComboBox1.Items.Add(Directory)
             If Directory = DirectoryChosen Then DoNothing = False
         Next

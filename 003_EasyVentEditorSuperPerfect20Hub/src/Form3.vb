@@ -23,7 +23,7 @@ Public Class Form3
         Next
         Dim foldernames As String() = System.IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each folder As String In foldernames
-            folder = folder.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            folder = IO.Path.GetFileName(folder)
             ' These three folders are never offered as a target.
             If folder <> "Final Fantasy Tactics - PSX" And folder <> "Final Fantasy Tactics - Complete" And folder <> "Final Fantasy Tactics - The Lion War" Then
                 ComboBox2.Items.Add(folder)
@@ -40,7 +40,7 @@ Public Class Form3
         Dim clear As Boolean = True
         Dim foldernames As String() = System.IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each folder As String In foldernames
-            folder = folder.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            folder = IO.Path.GetFileName(folder)
             If folder <> "Final Fantasy Tactics - PSX" And folder <> "Final Fantasy Tactics - Complete" And folder <> "Final Fantasy Tactics - The Lion War" Then
                 ComboBox2.Items.Add(folder)
             End If

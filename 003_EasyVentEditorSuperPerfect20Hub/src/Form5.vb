@@ -28,8 +28,8 @@ Public Class Form5
         Next
         Dim di() As String = Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each Directory In di
-            ' Strips the same prefix passed to GetDirectories, leaving only the folder name.
-            Dim Directory2 = Directory.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            ' Keeps only the folder name of the full path.
+            Dim Directory2 = IO.Path.GetFileName(Directory)
             ComboBox2.Items.Add(Directory2)
         Next
     End Sub
@@ -42,7 +42,7 @@ Public Class Form5
         Dim EventSearch As Boolean = True
         Dim di() As String = Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each Directory In di
-            Dim Directory2 = Directory.Replace(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\", "")
+            Dim Directory2 = IO.Path.GetFileName(Directory)
             ComboBox2.Items.Add(Directory2)
             If Directory2 = DirectoryChosen Then EventSearch = False
         Next
