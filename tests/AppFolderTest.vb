@@ -8,7 +8,7 @@
 Public MustInherit Class AppFolderTest
     Implements IDisposable
 
-    Protected Shared ReadOnly Root As String = AppDomain.CurrentDomain.BaseDirectory
+    Protected Shared ReadOnly Root As String = BaseWithSeparator()
     Protected Const DefaultConfig As String = "PSP=0" & vbCrLf & "TESTEVT='TEST.EVT'" & vbCrLf & "Offset='00002000'" & vbCrLf & "MultiCompile=0" & vbCrLf
 
     Protected Sub New()
@@ -24,9 +24,41 @@ Public MustInherit Class AppFolderTest
         IO.Directory.SetCurrentDirectory(Root)
     End Sub
 
+    ''' <summary>An event at 0x4000 (event 2) with one message, and the bytes it compiles to.</summary>
+    Protected Const GoodEvent As String = "Offset(x00004000)" & vbCrLf & "DisplayMessage(x10,x00,x0001,x00,x00,x00,+00000,+00000,-00002,x00)" & vbCrLf & "EventEnd()" & vbCrLf
+    Protected Shared ReadOnly GoodEventBytes As Byte() = {&H10, &H10, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, &HFE, &HFF, 0, &HDB}
+
+    ''' <summary>
+    ''' A started program's BaseDirectory ends with a separator, and the programs append names straight
+    ''' to it. The test runner's app domain has its base without one, so it is given one here.
+    ''' </summary>
+    Private Shared Function BaseWithSeparator() As String
+        Dim Base As String = AppDomain.CurrentDomain.BaseDirectory
+        If Not Base.EndsWith(IO.Path.DirectorySeparatorChar) Then
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim Setup As Object = GetType(AppDomain).GetProperty("SetupInformationNoCopy", Flags).GetValue(AppDomain.CurrentDomain)
+            GetType(AppDomainSetup).GetField("application_base", Flags).SetValue(Setup, Base & IO.Path.DirectorySeparatorChar)
+        End If
+        Return AppDomain.CurrentDomain.BaseDirectory
+    End Function
+
     Protected Shared Function AppPath(ByVal Name As String) As String
         Return IO.Path.Combine(Root, Name)
     End Function
+
+    ''' <summary>Writes an event file into a folder of Event Directories under Under.</summary>
+    Protected Shared Sub WriteEvent(ByVal Folder As String, ByVal Name As String, ByVal Text As String, Optional ByVal Under As String = "")
+        Dim EventFolder As String = IO.Path.Combine(Root, Under, "Event Directories", Folder)
+        IO.Directory.CreateDirectory(EventFolder)
+        IO.File.WriteAllText(IO.Path.Combine(EventFolder, Name & ".txt"), Text)
+    End Sub
+
+    ''' <summary>Presses and releases Keys on Target as its KeyPreview sees them.</summary>
+    Protected Shared Sub Press(ByVal Target As Form, ByVal Keys As Keys)
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(Control).GetMethod("OnKeyDown", Flags).Invoke(Target, {New KeyEventArgs(Keys)})
+        GetType(Control).GetMethod("OnKeyUp", Flags).Invoke(Target, {New KeyEventArgs(Keys)})
+    End Sub
 
     ''' <summary>The hub's main window, shown as the program starts it.</summary>
     Protected Shared Function StartHub() As Hub.Form1
