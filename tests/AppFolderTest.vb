@@ -26,7 +26,7 @@ Public MustInherit Class AppFolderTest
 
     ''' <summary>An event at 0x4000 (event 2) with one message, and the bytes it compiles to.</summary>
     Protected Const GoodEvent As String = "Offset(x00004000)" & vbCrLf & "DisplayMessage(x10,x00,x0001,x00,x00,x00,+00000,+00000,-00002,x00)" & vbCrLf & "EventEnd()" & vbCrLf
-    Protected Shared ReadOnly GoodEventBytes As Byte() = {&H10, &H10, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, &HFE, &HFF, 0, &HDB}
+    Protected Shared ReadOnly GoodEventBytes As Byte() = {&H10, &H10, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0, &HFE, &HFF, 0, &HDB}
 
     ''' <summary>
     ''' A started program's BaseDirectory ends with a separator, and the programs append names straight

@@ -27,7 +27,7 @@ Module EventDecompiler
                 ' x and r take one byte for two digits; a signed + or - value takes two bytes.
                 Dim Widths As Integer() = Params.Select(Function(Param) If(Param.StartsWith("x") Or Param.StartsWith("r"), Param.Length \ 2, 2)).ToArray()
                 If Not Templates.ContainsKey(Code) OrElse Position + 1 + Widths.Sum() > EventStop Then
-                    EventText.AppendLine("{" & Code.ToString("x2") & "}()")
+                    EventText.Append("{" & Code.ToString("x2") & "}()" & vbCrLf)
                     Exit Do
                 End If
                 Position += 1
@@ -45,7 +45,7 @@ Module EventDecompiler
                     End If
                 Next
                 Dim Name As String = Templates(Code).Remove(Templates(Code).IndexOf("("))
-                EventText.AppendLine(Name & "(" & String.Join(",", Values) & ")")
+                EventText.Append(Name & "(" & String.Join(",", Values) & ")" & vbCrLf)
                 If Name = "EventEnd" Then Exit Do
             Loop
             IO.File.WriteAllText(IO.Path.Combine(OutputFolder, (EventStart \ EventSize).ToString("000") & ".txt"), EventText.ToString())
