@@ -15,7 +15,7 @@ Public MustInherit Class AppFolderTest
         For Each Folder As String In {"Event Directories", ".EVT Directory", "Resources/PSX Events", "Work"}
             If IO.Directory.Exists(AppPath(Folder)) Then IO.Directory.Delete(AppPath(Folder), True)
         Next
-        For Each Leftover As String In {"CONFIG.INI", "TEST.EVT", "Resources/TEST.EVT", "Resources/event.txt", "README.txt", "slot1.sav"}
+        For Each Leftover As String In {"CONFIG.INI", "TEST.EVT", "Resources/TEST.EVT", "Resources/event.txt", "README.txt", "slot1.sav", "Resources/Source Files/Event Instruction List/XXX Event Instruction Size Table.txt"}
             IO.File.Delete(AppPath(Leftover))
         Next
         IO.Directory.CreateDirectory(AppPath("Event Directories"))
