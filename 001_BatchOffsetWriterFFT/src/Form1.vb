@@ -74,62 +74,66 @@ Public Class Form1
                 Dim eventNumber As String = scriptFile.Name.Remove(3)
                 If Not IsNumeric(eventNumber) Then
                     If Not IsNumeric("&H" + eventNumber) Then
-                        eventNumber = scriptFile.Name.Remove(7)
+                        ' Padding keeps Remove in range for names shorter than seven characters.
+                        eventNumber = scriptFile.Name.PadRight(7).Remove(7)
                         eventNumber = eventNumber.Remove(0, 4)
-                        If Not IsNumeric(eventNumber) Then
-                        Else
-                            Dim scriptStreamReader As New IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\" + DirectoryChosen & "\" & scriptFile.Name)
-                            ' RichTextBox1 is hidden and serves only as a text buffer, split into
-                            ' lines by its Lines property.
-                            RichTextBox1.Text = scriptStreamReader.ReadToEnd
-                            scriptStreamReader.Close()
-                            Dim offsetString As String = ""
-                            For Each line As String In RichTextBox1.Lines
-                                offsetString = line
-                                ' Comment lines are skipped, so a commented-out offset line is
-                                ' never matched. Spaces are removed before the prefix test, so
-                                ' "Offset (x00" also matches.
-                                If Not offsetString.ToString.StartsWith("//") Then
-                                    If offsetString.Contains(" ") Then
-                                        offsetString = offsetString.Replace(" ", "")
-                                    End If
-                                    If offsetString.StartsWith("Offset(x00") Then
-                                        Exit For
-                                    End If
-                                End If
-                                ' Resetting here means offsetString stays non-empty only when the
-                                ' loop left through Exit For, so the check below tells whether an
-                                ' offset line was found.
-                                offsetString = ""
-                            Next
-                            If offsetString <> "" Then
-                                ' Worked example: event 5 gives 5 * 8192 = 40960 = &HA000, written
-                                ' as "Offset(x0000A000)"; in War of the Lions mode 5 * 10240 =
-                                ' 51200 = &HC800, written as "Offset(x0000C800)".
-                                Dim writeNumber As Int32 = Convert.ToInt32(eventNumber)
-                                If CheckBox1.Checked = False Then
-                                    writeNumber = writeNumber * 8192
-                                Else
-                                    writeNumber = writeNumber * 10240
-                                End If
-                                eventNumber = Convert.ToString(Hex(writeNumber))
-                                ' Hex gives no leading zeros, so it is padded to eight digits.
-                                ' Three decimal digits give at most 999 * 10240, which is under
-                                ' 16^6, so the padding always runs.
-                                Do Until eventNumber.Length >= 8
-                                    eventNumber = "0" + eventNumber
-                                Loop
-                                eventNumber = "Offset(x" + eventNumber + ")"
-                                ' Replace changes every occurrence of the matched text in the
-                                ' file, not only the first offset line.
-                                RichTextBox1.Text = RichTextBox1.Text.Replace(offsetString, eventNumber)
-                                ' This constructor overwrites the whole file; the original text is
-                                ' not kept anywhere else.
-                                Dim scriptStreamWriter As New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\" + DirectoryChosen & "\" & scriptFile.Name)
-                                scriptStreamWriter.Write(RichTextBox1.Text)
-                                scriptStreamWriter.Close()
+                    End If
+                End If
+                If Not IsNumeric(eventNumber) Then
+                Else
+                    Dim scriptStreamReader As New IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\" + DirectoryChosen & "\" & scriptFile.Name)
+                    ' RichTextBox1 is hidden and serves only as a text buffer, split into
+                    ' lines by its Lines property.
+                    RichTextBox1.Text = scriptStreamReader.ReadToEnd
+                    scriptStreamReader.Close()
+                    Dim offsetString As String = ""
+                    Dim offsetLine As String = ""
+                    For Each line As String In RichTextBox1.Lines
+                        offsetString = line
+                        offsetLine = line
+                        ' Comment lines are skipped, so a commented-out offset line is
+                        ' never matched. Spaces are removed before the prefix test, so
+                        ' "Offset (x00" also matches; offsetLine keeps the line as written
+                        ' for the replacement below.
+                        If Not offsetString.ToString.StartsWith("//") Then
+                            If offsetString.Contains(" ") Then
+                                offsetString = offsetString.Replace(" ", "")
+                            End If
+                            If offsetString.StartsWith("Offset(x00") Then
+                                Exit For
                             End If
                         End If
+                        ' Resetting here means offsetString stays non-empty only when the
+                        ' loop left through Exit For, so the check below tells whether an
+                        ' offset line was found.
+                        offsetString = ""
+                    Next
+                    If offsetString <> "" Then
+                        ' Worked example: event 5 gives 5 * 8192 = 40960 = &HA000, written
+                        ' as "Offset(x0000A000)"; in War of the Lions mode 5 * 10240 =
+                        ' 51200 = &HC800, written as "Offset(x0000C800)".
+                        Dim writeNumber As Int32 = Convert.ToInt32(eventNumber)
+                        If CheckBox1.Checked = False Then
+                            writeNumber = writeNumber * 8192
+                        Else
+                            writeNumber = writeNumber * 10240
+                        End If
+                        eventNumber = Convert.ToString(Hex(writeNumber))
+                        ' Hex gives no leading zeros, so it is padded to eight digits.
+                        ' Three decimal digits give at most 999 * 10240, which is under
+                        ' 16^6, so the padding always runs.
+                        Do Until eventNumber.Length >= 8
+                            eventNumber = "0" + eventNumber
+                        Loop
+                        eventNumber = "Offset(x" + eventNumber + ")"
+                        ' Replace changes every occurrence of the matched line in the
+                        ' file, not only the first offset line.
+                        RichTextBox1.Text = RichTextBox1.Text.Replace(offsetLine, eventNumber)
+                        ' This constructor overwrites the whole file; the original text is
+                        ' not kept anywhere else.
+                        Dim scriptStreamWriter As New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory + "\Event Directories\" + DirectoryChosen & "\" & scriptFile.Name)
+                        scriptStreamWriter.Write(RichTextBox1.Text)
+                        scriptStreamWriter.Close()
                     End If
                 End If
             Next
@@ -146,8 +150,10 @@ Public Class Form1
                     RichTextBox1.Text = scriptStreamReader.ReadToEnd
                     scriptStreamReader.Close()
                     Dim offsetString As String = ""
+                    Dim offsetLine As String = ""
                     For Each line As String In RichTextBox1.Lines
                         offsetString = line
+                        offsetLine = line
                         If Not offsetString.ToString.StartsWith("//") Then
                             If offsetString.Contains(" ") Then
                                 offsetString = offsetString.Replace(" ", "")
@@ -170,7 +176,7 @@ Public Class Form1
                             eventNumber = "0" + eventNumber
                         Loop
                         eventNumber = "Offset(x" + eventNumber + ")"
-                        RichTextBox1.Text = RichTextBox1.Text.Replace(offsetString, eventNumber)
+                        RichTextBox1.Text = RichTextBox1.Text.Replace(offsetLine, eventNumber)
                         Dim scriptStreamWriter As New IO.StreamWriter(IO.Directory.GetCurrentDirectory + "\Event Directories\" + DirectoryChosen & "\" & scriptFile.Name)
                         scriptStreamWriter.Write(RichTextBox1.Text)
                         scriptStreamWriter.Close()
@@ -180,7 +186,7 @@ Public Class Form1
         Else
             Dim eventDirectory As String = AppDomain.CurrentDomain.BaseDirectory
             eventDirectory = eventDirectory.Replace("\Resources\", "\Event Directories\")
-            If IO.Directory.Exists(eventDirectory) Then
+            If DirectoryChosen <> "" And IO.Directory.Exists(eventDirectory + DirectoryChosen) Then
                 Dim scriptDirectory As New IO.DirectoryInfo(eventDirectory + DirectoryChosen)
                 Dim foundScriptFiles() As IO.FileInfo = scriptDirectory.GetFiles("*.txt")
                 Dim scriptFile As IO.FileInfo
@@ -191,8 +197,10 @@ Public Class Form1
                         RichTextBox1.Text = scriptStreamReader.ReadToEnd
                         scriptStreamReader.Close()
                         Dim offsetString As String = ""
+                        Dim offsetLine As String = ""
                         For Each line As String In RichTextBox1.Lines
                             offsetString = line
+                            offsetLine = line
                             If Not offsetString.ToString.StartsWith("//") Then
                                 If offsetString.Contains(" ") Then
                                     offsetString = offsetString.Replace(" ", "")
@@ -213,7 +221,7 @@ Public Class Form1
                                 eventNumber = "0" + eventNumber
                             Loop
                             eventNumber = "Offset(x" + eventNumber + ")"
-                            RichTextBox1.Text = RichTextBox1.Text.Replace(offsetString, eventNumber)
+                            RichTextBox1.Text = RichTextBox1.Text.Replace(offsetLine, eventNumber)
                             Dim scriptStreamWriter As New IO.StreamWriter(eventDirectory + DirectoryChosen + "\" & scriptFile.Name)
                             scriptStreamWriter.Write(RichTextBox1.Text)
                             scriptStreamWriter.Close()
