@@ -34,9 +34,9 @@ Public Class Form1
             Dim files() As FileInfo = scandirectory.GetFiles("*.txt")
             Dim file As FileInfo
             For Each file In files
-                ' Every ".txt" in the name is removed, so "Move.txt" becomes "Move", which the
-                ' selection handler turns back into the same path.
-                Dim rev = file.Name.Replace(".txt", "")
+                ' The extension is dropped whatever its case, so "Move.txt" becomes "Move", which
+                ' the selection handler turns back into the same path.
+                Dim rev = Path.GetFileNameWithoutExtension(file.Name)
                 ' The size table file sits in the same folder but is kept out of the list.
                 If Not rev = "XXX Event Instruction Size Table" Then
                     ComboBox1.Items.Add(rev)
@@ -49,7 +49,7 @@ Public Class Form1
                 Dim files() As FileInfo = scandirectoryalt.GetFiles("*.txt")
                 Dim file As FileInfo
                 For Each file In files
-                    Dim rev = file.Name.Replace(".txt", "")
+                    Dim rev = Path.GetFileNameWithoutExtension(file.Name)
                     If Not rev = "XXX Event Instruction Size Table" Then
                         ComboBox1.Items.Add(rev)
                     End If
@@ -70,7 +70,7 @@ Public Class Form1
             Dim files() As FileInfo = scandirectory.GetFiles("*.txt")
             Dim file As FileInfo
             For Each file In files
-                Dim rev = file.Name.Replace(".txt", "")
+                Dim rev = Path.GetFileNameWithoutExtension(file.Name)
                 If Not rev = "XXX Event Instruction Size Table" Then
                     ComboBox1.Items.Add(rev)
                 End If
@@ -82,7 +82,7 @@ Public Class Form1
                 Dim files() As FileInfo = scandirectoryalt.GetFiles("*.txt")
                 Dim file As FileInfo
                 For Each file In files
-                    Dim rev = file.Name.Replace(".txt", "")
+                    Dim rev = Path.GetFileNameWithoutExtension(file.Name)
                     If Not rev = "XXX Event Instruction Size Table" Then
                         ComboBox1.Items.Add(rev)
                     End If
