@@ -13,6 +13,7 @@ Public Class HubCompileTests
         Press(Home, Keys.Control Or Keys.E)
         Dim Compile As Hub.Form4 = Hub.My.MyProject.Forms.Form4
         Compile.ComboBox1.SelectedItem = "BATTLE"
+        IO.Directory.SetCurrentDirectory(AppPath(".EVT Directory"))
         Assert.Equal("Event Compiled Successfully!", Assert.Single(Answering(Sub() Compile.Button3.PerformClick())))
         Assert.Equal(GoodEventBytes, ReadBytes(".EVT Directory/BATTLE.EVT", &H4000, GoodEventBytes.Length))
         Assert.False(IO.File.Exists(AppPath("TEST.EVT")))
@@ -27,6 +28,7 @@ Public Class HubCompileTests
         Dim Chooser As Hub.Form6 = Hub.My.MyProject.Forms.Form6
         Assert.True(Chooser.Visible)
         Chooser.ComboBox1.SelectedItem = "slot1.sav"
+        IO.File.Delete(AppPath("CONFIG.INI"))
         Chooser.Button2.PerformClick()
         Assert.True(Home.CheckBox1.Checked)
         For Each Copy As String In {"CONFIG.INI", "Resources/CONFIG.INI"}
@@ -36,6 +38,7 @@ Public Class HubCompileTests
             Assert.Matches("(^|\n)Offset='0004A96C'", Config)
         Next
         Home.RichTextBox1.Text = GoodEvent
+        IO.Directory.SetCurrentDirectory(AppPath(".EVT Directory"))
         Assert.Equal("Event Compiled Successfully to Save State!", Assert.Single(Answering(Sub() Home.Button5.PerformClick())))
         Assert.Equal(GoodEventBytes, ReadBytes("slot1.sav", &H4A96C, GoodEventBytes.Length))
         Assert.Equal(GoodEvent, Home.RichTextBox1.Text.Replace(vbLf, vbCrLf).Replace(vbCr & vbCr, vbCr))
@@ -56,6 +59,10 @@ Public Class HubCompileTests
         Assert.False(Home.CheckBox1.Checked)
         Assert.Contains("TESTEVT='TEST.EVT'", IO.File.ReadAllText(AppPath("CONFIG.INI")))
         Assert.Matches("(^|\n)Offset='00002000'", IO.File.ReadAllText(AppPath("CONFIG.INI")))
+        Home.CheckBox1.Checked = True
+        IO.File.Delete(AppPath("CONFIG.INI"))
+        Answering(Sub() Press(Hub.My.MyProject.Forms.Form6, Keys.F4))
+        Assert.False(Home.CheckBox1.Checked)
     End Sub
 
     <Fact>
@@ -75,14 +82,19 @@ Public Class HubCompileTests
         IO.File.WriteAllBytes(AppPath(".EVT Directory/BATTLE.EVT"), New Byte(&HFFFF) {})
         WriteEvent("Chapter 1", "002 Meeting", GoodEvent)
         WriteEvent("Chapter 1", "003 Battle", GoodEvent.Replace("x00004000", "x00006000"))
+        IO.File.WriteAllText(AppPath("slot1.sav"), "")
+        IO.File.WriteAllText(AppPath("Resources/CONFIG.INI"), DefaultConfig.Replace("TEST.EVT", "slot1.sav"))
         Dim Home As Hub.Form1 = StartHub()
         Press(Home, Keys.Control Or Keys.P)
         Dim Compile As Hub.Form5 = Hub.My.MyProject.Forms.Form5
         Compile.ComboBox1.SelectedItem = "BATTLE"
         Compile.ComboBox2.SelectedItem = "Chapter 1"
+        IO.File.Delete(AppPath("CONFIG.INI"))
+        IO.Directory.SetCurrentDirectory(AppPath(".EVT Directory"))
         Assert.Equal("Directory Compiled Successfully!", Assert.Single(Answering(Sub() Compile.Button3.PerformClick())))
         Assert.Equal(GoodEventBytes, ReadBytes(".EVT Directory/BATTLE.EVT", &H4000, GoodEventBytes.Length))
         Assert.Equal(GoodEventBytes, ReadBytes(".EVT Directory/BATTLE.EVT", &H6000, GoodEventBytes.Length))
+        Assert.Contains("TESTEVT='slot1.sav'", IO.File.ReadAllText(AppPath("CONFIG.INI")))
     End Sub
 
     <Fact>
@@ -97,6 +109,7 @@ Public Class HubCompileTests
         Dim Decompile As Hub.Form3 = Hub.My.MyProject.Forms.Form3
         Decompile.ComboBox1.SelectedItem = "BATTLE"
         Decompile.ComboBox2.SelectedItem = "Decompiled"
+        IO.Directory.SetCurrentDirectory(AppPath(".EVT Directory"))
         Dim Messages As List(Of String) = Answering(Sub() Decompile.Button3.PerformClick(), DialogResult.Yes)
         Assert.Equal("Decompile of chosen .EVT file complete!", Messages.Last())
         Dim Folder As String = AppPath("Event Directories/Decompiled/")

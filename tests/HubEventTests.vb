@@ -51,8 +51,11 @@ Public Class HubEventTests
         Save.ComboBox1.SelectedItem = "Chapter 1"
         Save.TextBox1.Text = "Meeting"
         Assert.Equal("Event Offset is not a multiple of x00002000!", Assert.Single(Answering(Sub() Save.Button3.PerformClick())))
+        Home.RichTextBox1.Text = GoodEvent.Replace("x00004000", "x004000")
+        Assert.Equal("Event Offset is Invalid!", Assert.Single(Answering(Sub() Save.Button3.PerformClick())))
         Press(Save, Keys.Control Or Keys.O)
         Assert.True(Save.CheckBox2.Checked And Save.ComboBox2.Enabled And Not Save.TextBox1.Enabled)
+        Assert.Equal("No Event Name Given!", Assert.Single(Answering(Sub() Save.Button3.PerformClick())))
         Save.ComboBox2.SelectedItem = "002 Meeting"
         Home.RichTextBox1.Text = GoodEvent.Replace("x00004000", "x00006000")
         Answering(Sub() Save.Button3.PerformClick())
@@ -124,6 +127,7 @@ Public Class HubEventTests
             "Command DisplayMessage(x10,x00,x0001,x00,x00,x00,+00000,+00000,+00000,x00) On Line 7 does Not have the correct number Of parameters."},
             Message.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
         Assert.Equal("Offset On Line 1 is not a valid Hexadecimal value.", Assert.Single(Answering(Sub() Home.EventConsistency("Offset(x0000ZZ00)"))).Trim())
+        Assert.Equal("Offset On Line 1 is not a valid Hexadecimal value.", Assert.Single(Answering(Sub() Home.EventConsistency("Offset(x004000)"))).Trim())
         Assert.Empty(Answering(Sub() Result = Home.EventConsistency(GoodEvent)))
         Assert.False(Result)
     End Sub

@@ -24,6 +24,10 @@ Public Class HubSearchTests
         Assert.Equal(11, Home.RichTextBox1.SelectionStart)
         Answering(Sub() Press(Home, Keys.F3), DialogResult.No)
         Assert.Equal(11, Home.RichTextBox1.SelectionStart)
+        Search.Button1.PerformClick()
+        Home.RichTextBox1.Text = "ABC"
+        Answering(Sub() Press(Home, Keys.F3), DialogResult.Yes)
+        Assert.Equal(0, Home.RichTextBox1.SelectionStart)
     End Sub
 
     <Fact>

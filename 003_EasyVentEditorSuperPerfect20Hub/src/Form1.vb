@@ -345,11 +345,10 @@ Public Class Form1
                     RichTextBox1.SaveFile(AppDomain.CurrentDomain.BaseDirectory & "\Resources\event.txt", RichTextBoxStreamType.PlainText)
                     My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory & SaveStateLoaded, AppDomain.CurrentDomain.BaseDirectory & "\Resources\" & SaveStateLoaded,
                                                 FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
-                    ' Shell resolves this relative path against the current working directory,
-                    ' while the existence check above uses BaseDirectory. Both name the same file
-                    ' only when the working directory is the application folder. Shell waits for
-                    ' the compiler, so the save state holds the event before the copies go.
-                    Shell("Resources/Event_Compiler_2.01b.exe", AppWinStyle.Hide, True) 'This compiles the Event and Saves it to the chosen SaveState, which is committed to memory before the (potential) fix.
+                    ' The compiler is started from BaseDirectory, the folder the existence check
+                    ' above uses, whatever the working directory. Shell waits for the compiler,
+                    ' so the save state holds the event before the copies go.
+                    Shell("""" & AppDomain.CurrentDomain.BaseDirectory & "Resources/Event_Compiler_2.01b.exe""", AppWinStyle.Hide, True) 'This compiles the Event and Saves it to the chosen SaveState, which is committed to memory before the (potential) fix.
                     If CommentFix Then
                         RichTextBox1.Text = RichTextBox1.Text.Replace("//Offset(x", "Offset(x")
                         CommentFix = False
@@ -419,7 +418,7 @@ Public Class Form1
             Dim LineText As String = Line 'This variable writes the string Line, since For Each statements use constants that cannot be modified by the program.
             ' Blank and comment lines are skipped but still counted, because LineNumber is
             ' advanced after this If. Reported line numbers therefore match the editor's lines.
-            If Not LineText = "" And Not LineText.StartsWith("//") Then
+            If Not LineText.Trim() = "" And Not LineText.Trim().StartsWith("//") Then
                 If EventFinished = False Then
                     If LineText.Contains(" ") Then
                         ' All spaces are removed, so "Offset (x00002000)" is read as
@@ -446,10 +445,10 @@ Public Class Form1
                             End If
                             ' Strips the 8 characters of "Offset(x", then the single character
                             ' after eight digits. Example: "Offset(x00004000)" gives "00004000)",
-                            ' then "00004000". Fewer than nine characters after "Offset(x" makes
-                            ' the second Remove throw.
+                            ' then "00004000". With fewer than nine characters after "Offset(x"
+                            ' nothing more is removed, and the hex test below rejects the rest.
                             OffsetTester = OffsetTester.Remove(0, 8)
-                            OffsetTester = OffsetTester.Remove(8, 1)
+                            If OffsetTester.Length > 8 Then OffsetTester = OffsetTester.Remove(8, 1)
                             ' The value is parsed into a 32-bit Integer, so at most eight hex
                             ' digits fit. AddReturnValue is only the out target; the value is
                             ' parsed again below.
@@ -947,6 +946,7 @@ Public Class Form1
                                 CheckBox1.Checked = True
                             End If
                             MsgBox("Cannot change to/from Compile to SaveState Mode because CONFIG.INI is missing!", , "EasyVent Editor Super Perfect 2.0 by PelriLio")
+                            SaveStateCheck = False
                         End If
                     Else
                         SaveStateCheck = False 'This line is added to ensure the CONFIG.INI is not interrupted by the SaveState check boolean changes by code.
@@ -1128,6 +1128,8 @@ Public Class Form1
         ' The EndPosition argument is always replaced by the text length, so a search always runs
         ' to the end.
         EndPosition = EvaluationText.Length
+        ' A start past the end, left from a longer text, searches nothing and reaches the end.
+        If StartPosition > EndPosition Then StartPosition = EndPosition
         If EndPosition < 1 Then
             If Not MatchCase Then
                 ' The stored TextToFind itself is lowered, so later calls and the selection length
@@ -1135,7 +1137,6 @@ Public Class Form1
                 TextToFind = TextToFind.ToLower()
                 EvaluationText = RichTextBox1.Text.ToLower()
                 ' IndexOf takes a count, here the characters from StartPosition to the end.
-                ' StartPosition must not exceed the text length.
                 StringLocator = EvaluationText.IndexOf(TextToFind, StartPosition, EndPosition - StartPosition)
             Else
                 StringLocator = RichTextBox1.Text.IndexOf(TextToFind, StartPosition, EndPosition - StartPosition)

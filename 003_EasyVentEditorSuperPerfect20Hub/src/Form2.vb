@@ -78,7 +78,7 @@ Public Class Form2
 
         If Not DirectoryChosen = "" And IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen) = True Then
             ' New-event mode takes the typed name, and overwrite mode takes the picked item.
-            If CheckBox1.Checked = True Then EventChosen = TextBox1.Text Else EventChosen = ComboBox2.SelectedItem.ToString
+            If CheckBox1.Checked = True Then EventChosen = TextBox1.Text Else EventChosen = CStr(ComboBox2.SelectedItem)
 
             If Not EventChosen = "" Then
                 ' GetOut is a field, so it is reset on every click. If it were not, an earlier
@@ -108,8 +108,9 @@ Public Class Form2
                         ' example, "Offset(x00004000)" becomes "00004000)".
                         EventOffset = EventOffset.Remove(0, 8)
                         ' This drops the ninth character, normally the closing ")". Anything after
-                        ' it stays in the string, so the hex parse below rejects it.
-                        EventOffset = EventOffset.Remove(8, 1)
+                        ' it stays in the string, so the hex parse below rejects it, as it rejects
+                        ' the ")" left by fewer than eight digits.
+                        If EventOffset.Length > 8 Then EventOffset = EventOffset.Remove(8, 1)
                         If Int32.TryParse(EventOffset, Globalization.NumberStyles.AllowHexSpecifier, Nothing, 0) Then
                             Dim MultiplierNum As Integer = 8192
                             If Form1.CheckBox2.Checked = True Then MultiplierNum = 10240

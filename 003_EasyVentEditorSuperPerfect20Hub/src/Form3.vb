@@ -18,7 +18,7 @@ Public Class Form3
         'Load Form Contents
         Dim folderPath As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\")
         For Each folder As FileInfo In folderPath.GetFiles("*.EVT")
-            Dim FolderString As String = folder.Name.Replace(".EVT", "")
+            Dim FolderString As String = Path.GetFileNameWithoutExtension(folder.Name)
             ComboBox1.Items.Add(FolderString)
         Next
         Dim foldernames As String() = System.IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
@@ -60,7 +60,7 @@ Public Class Form3
         Dim clear As Boolean = True
         Dim folderPath As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\")
         For Each folder As FileInfo In folderPath.GetFiles("*.EVT")
-            Dim FolderString As String = folder.Name.Replace(".EVT", "")
+            Dim FolderString As String = Path.GetFileNameWithoutExtension(folder.Name)
             ComboBox1.Items.Add(FolderString)
             If FolderString = EVTChosen Then
                 clear = False
@@ -95,7 +95,7 @@ Public Class Form3
                         If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory + "\Resources\TEST.EVT") Then
                             My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory + "TEST.EVT", AppDomain.CurrentDomain.BaseDirectory + "\Resources\TEST.EVT", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
                         End If
-                        Shell("Resources/Event_Decompiler_2.04.exe", 0)
+                        Shell("""" & AppDomain.CurrentDomain.BaseDirectory & "Resources/Event_Decompiler_2.04.exe""", 0, True)
                         Threading.Thread.Sleep(3000)
                         ' Overwrite is on, so same-named files in the target folder are replaced,
                         ' which is what the prompt warns about. An empty DirectoryChosen moves the

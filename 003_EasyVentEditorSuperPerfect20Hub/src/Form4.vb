@@ -14,9 +14,8 @@ Public Class Form4
         Dim aryFi As IO.FileInfo() = di.GetFiles("*.EVT")
         Dim fi As IO.FileInfo
         For Each fi In aryFi
-            ' Example: "BATTLE.EVT" becomes "BATTLE". The replace is case-sensitive, so a
-            ' lowercase extension stays in the name.
-            Dim EventName As String = fi.Name.Replace(".EVT", "")
+            ' Example: "BATTLE.EVT" or "BATTLE.evt" becomes "BATTLE".
+            Dim EventName As String = Path.GetFileNameWithoutExtension(fi.Name)
             ' The base game's event files are never offered as compile targets.
             If EventName <> "FFTVANILLA" And EventName <> "FFTCOMPLETE" And EventName <> "FFTTHELIONWAR" Then
                 ComboBox1.Items.Add(EventName)
@@ -68,7 +67,7 @@ Public Class Form4
                         If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\TEST.EVT") Then
                             My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory & "TEST.EVT", AppDomain.CurrentDomain.BaseDirectory & "\Resources\TEST.EVT", FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                         End If
-                        Shell("Resources/Event_Compiler_2.01b.exe", AppWinStyle.Hide, True, -1)
+                        Shell("""" & AppDomain.CurrentDomain.BaseDirectory & "Resources/Event_Compiler_2.01b.exe""", AppWinStyle.Hide, True, -1)
                         ' TEST.EVT is copied back over the chosen file, then both temporary files
                         ' are deleted.
                         My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory & "TEST.EVT", AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\" & EVTChosen & ".EVT", FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
@@ -102,7 +101,7 @@ Public Class Form4
         Dim aryFi As IO.FileInfo() = di.GetFiles("*.EVT")
         Dim fi As IO.FileInfo
         For Each fi In aryFi
-            Dim EventName As String = fi.Name.Replace(".EVT", "")
+            Dim EventName As String = Path.GetFileNameWithoutExtension(fi.Name)
             If EventName <> "FFTVANILLA" And EventName <> "FFTCOMPLETE" And EventName <> "FFTTHELIONWAR" Then
                 ComboBox1.Items.Add(EventName)
             End If

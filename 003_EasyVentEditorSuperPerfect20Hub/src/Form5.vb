@@ -18,9 +18,8 @@ Public Class Form5
         Dim aryFi As FileInfo() = dir_Info.GetFiles("*.EVT")
         Dim fi As FileInfo
         For Each fi In aryFi
-            ' Replace removes every ".EVT" in the name and is case-sensitive, so "A.EVT" is listed
-            ' as "A".
-            Dim EVTItem As String = fi.Name.Replace(".EVT", "")
+            ' The extension is dropped whatever its case, so "A.EVT" is listed as "A".
+            Dim EVTItem As String = Path.GetFileNameWithoutExtension(fi.Name)
             ' These three names are never offered as compile targets.
             If Not EVTItem = "FFTVANILLA" And Not EVTItem = "FFTCOMPLETE" And Not EVTItem = "FFTTHELIONWAR" Then
                 ComboBox1.Items.Add(EVTItem)
@@ -60,7 +59,7 @@ Public Class Form5
         Dim aryFi As FileInfo() = dir_Info.GetFiles("*.EVT")
         Dim fi As FileInfo
         For Each fi In aryFi
-            Dim EVTItem As String = fi.Name.Replace(".EVT", "")
+            Dim EVTItem As String = Path.GetFileNameWithoutExtension(fi.Name)
             If Not EVTItem = "FFTVANILLA" And Not EVTItem = "FFTCOMPLETE" And Not EVTItem = "FFTTHELIONWAR" Then
                 ComboBox1.Items.Add(EVTItem)
             End If
@@ -86,16 +85,16 @@ Public Class Form5
         If ErrorInConfig = False Then
             If File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Resources\Event_Compiler_2.01b.exe") Then
                 If File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\" & EVTChosen & ".EVT") Then
-                    Dim directory As DirectoryInfo = New DirectoryInfo(System.IO.Directory.GetCurrentDirectory & "\Event Directories\" & DirectoryChosen)
+                    Dim directory As DirectoryInfo = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen)
                     Dim files As FileInfo() = directory.GetFiles("*.txt")
                     My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\" & EVTChosen & ".EVT", AppDomain.CurrentDomain.BaseDirectory & "TEST.EVT", FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                     If Not Form1.SaveStateLoaded = "" And Form1.CheckBox1.Checked = True Then
-                        Dim ConfigReader = New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "\CONFIG.INI")
+                        Dim ConfigReader = New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "\Resources\CONFIG.INI")
                         Dim ConfigContents As String = ConfigReader.ReadToEnd()
                         ConfigReader.Close()
                         ' Only an exact match is rewritten: "TESTEVT='x'" becomes
-                        ' "TESTEVT='TEST.EVT'". The root file is read, and both copies are written
-                        ' with the same text so they stay identical.
+                        ' "TESTEVT='TEST.EVT'". The Resources copy, checked above, is read, and
+                        ' both copies are written with the same text so they stay identical.
                         If ConfigContents.Contains("TESTEVT='" & Form1.SaveStateLoaded & "'") Then
                             ConfigContents = ConfigContents.Replace("TESTEVT='" & Form1.SaveStateLoaded & "'", "TESTEVT='TEST.EVT'")
                             Dim TestDefWriter = New StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "\Resources\CONFIG.INI")
@@ -119,10 +118,10 @@ Public Class Form5
                             Dim writer = New StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "\Resources\event.txt")
                             writer.Write(Command)
                             writer.Close()
-                            ' Each script goes through Resources\event.txt. The compiler path is
-                            ' relative, so it resolves against the working directory. Shell waits,
-                            ' so each script is compiled before the next one is written.
-                            Shell("Resources/Event_Compiler_2.01b.exe", AppWinStyle.Hide, True)
+                            ' Each script goes through Resources\event.txt. The compiler is started
+                            ' from BaseDirectory, whatever the working directory. Shell waits, so
+                            ' each script is compiled before the next one is written.
+                            Shell("""" & AppDomain.CurrentDomain.BaseDirectory & "Resources/Event_Compiler_2.01b.exe""", AppWinStyle.Hide, True)
                         End If
                     Next
                     ' Copies the compiled working copy back to the chosen .EVT, then removes
@@ -131,7 +130,7 @@ Public Class Form5
                     My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "TEST.EVT", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                     My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "\Resources\event.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                     If Not Form1.SaveStateLoaded = "" And Form1.CheckBox1.Checked = True Then
-                        Dim ConfigReader = New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "\CONFIG.INI")
+                        Dim ConfigReader = New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "\Resources\CONFIG.INI")
                         Dim ConfigContents As String = ConfigReader.ReadToEnd()
                         ConfigReader.Close()
                         ' Swaps the TEST.EVT entry back to the save-state name in both config

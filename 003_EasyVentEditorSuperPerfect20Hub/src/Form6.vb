@@ -64,9 +64,8 @@ Public Class Form6
             End If
         End If
         If Not configiniblank Then
-            ' Always reads the root copy, so the root CONFIG.INI must exist whenever the Resources
-            ' copy does.
-            Dim sr As New StreamReader(AppDomain.CurrentDomain.BaseDirectory + "\CONFIG.INI")
+            ' Reads the Resources copy, which the check above makes sure of.
+            Dim sr As New StreamReader(AppDomain.CurrentDomain.BaseDirectory + "\Resources\CONFIG.INI")
             Dim config As String = sr.ReadToEnd
             sr.Close()
             ' Restores only when the entry names exactly the loaded save state. An empty
@@ -92,9 +91,8 @@ Public Class Form6
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ' Set before any check because the path test and the TESTEVT value are built from it. An
-        ' empty choice fails the File.Exists test and shows the "no longer exists" message.
-        Form1.SaveStateLoaded = SaveStateChosen
+        ' The choice becomes the loaded save state only once CONFIG.INI names it. An empty choice
+        ' fails the File.Exists test and shows the "no longer exists" message.
         Dim configiniblank As Boolean = False
         If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory + "\Resources\CONFIG.INI") Then
             If File.Exists(AppDomain.CurrentDomain.BaseDirectory + "\CONFIG.INI") Then
@@ -104,13 +102,14 @@ Public Class Form6
             End If
         End If
         If Not configiniblank Then
-            If File.Exists(AppDomain.CurrentDomain.BaseDirectory + Form1.SaveStateLoaded) Then
-                Dim sr As New StreamReader(AppDomain.CurrentDomain.BaseDirectory + "\CONFIG.INI")
+            If File.Exists(AppDomain.CurrentDomain.BaseDirectory + SaveStateChosen) Then
+                Dim sr As New StreamReader(AppDomain.CurrentDomain.BaseDirectory + "\Resources\CONFIG.INI")
                 Dim config As String = sr.ReadToEnd
                 sr.Close()
                 Form1.CheckBox1.Checked = True
                 If (config.Contains("TESTEVT='TEST.EVT'")) And (config.Contains("Offset='")) Then
-                    config = config.Replace("TESTEVT='TEST.EVT'", "TESTEVT='" + Form1.SaveStateLoaded + "'")
+                    config = config.Replace("TESTEVT='TEST.EVT'", "TESTEVT='" + SaveStateChosen + "'")
+                    Form1.SaveStateLoaded = SaveStateChosen
                     If Not config.Contains("//Offset='0004A96C'") Then
                         ' "Offset='" is 8 characters, plus 8 hex digits and the closing quote,
                         ' which gives 17. The new line goes right after the first Offset=' entry,
@@ -137,7 +136,7 @@ Public Class Form6
                 End If
                 Me.Close()
             Else
-                MsgBox("SaveState " + Form1.SaveStateLoaded + " no longer exists for some reason. Please choose a new SaveState!", vbOKOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio")
+                MsgBox("SaveState " + SaveStateChosen + " no longer exists for some reason. Please choose a new SaveState!", vbOKOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio")
             End If
         Else
             MsgBox("CONFIG.INI is Missing! Cannot enter Compile to SaveState Mode! Please add CONFIG.INI to ROOT and try again!", vbOKOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio")

@@ -1,9 +1,10 @@
 ' Stand-in for Event_Compiler_2.01b.exe, the event compiler that the hub runs from Resources. The
-' real program is not part of this repo and can't be had. Run with the working directory at the
-' app root, it compiles Resources\event.txt into the file that CONFIG.INI's TESTEVT names, at the
-' event's first Offset line, or at CONFIG.INI's active Offset when the event has none.
+' real program is not part of this repo and can't be had. Working in the app root, the folder
+' above its own, it compiles Resources\event.txt into the file that CONFIG.INI's TESTEVT names, at
+' the event's first Offset line, or at CONFIG.INI's active Offset when the event has none.
 Module EventCompiler
     Sub Main()
+        IO.Directory.SetCurrentDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, ".."))
         Dim Target As String = ""
         Dim Offset As Long = -1
         For Each Line As String In IO.File.ReadAllLines(IO.Path.Combine("Resources", "CONFIG.INI"))

@@ -1,9 +1,10 @@
 ' Stand-in for Event_Decompiler_2.04.exe, the event decompiler that the hub runs from Resources. The
-' real program is not part of this repo and can't be had. Run with the working directory at the
-' app root, it writes each event of TEST.EVT that is not all zero bytes into Resources\PSX Events\
-' as NNN.txt, decoded with the templates of the instruction list.
+' real program is not part of this repo and can't be had. Working in the app root, the folder
+' above its own, it writes each event of TEST.EVT that is not all zero bytes into
+' Resources\PSX Events\ as NNN.txt, decoded with the templates of the instruction list.
 Module EventDecompiler
     Sub Main()
+        IO.Directory.SetCurrentDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, ".."))
         Dim EventSize As Integer = &H2000
         If IO.File.ReadAllText(IO.Path.Combine("Resources", "CONFIG.INI")).Contains("PSP=1") Then EventSize = &H2800
         ' The first line of "NNN Name.txt" is the template of the decimal opcode NNN.
