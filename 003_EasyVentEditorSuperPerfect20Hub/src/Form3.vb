@@ -96,7 +96,6 @@ Public Class Form3
                             My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory + "TEST.EVT", AppDomain.CurrentDomain.BaseDirectory + "\Resources\TEST.EVT", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
                         End If
                         Shell("""" & AppDomain.CurrentDomain.BaseDirectory & "Resources/Event_Decompiler_2.04.exe""", 0, True)
-                        Threading.Thread.Sleep(3000)
                         ' Overwrite is on, so same-named files in the target folder are replaced,
                         ' which is what the prompt warns about. An empty DirectoryChosen moves the
                         ' output into Event Directories itself.
