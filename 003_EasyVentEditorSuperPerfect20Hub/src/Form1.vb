@@ -259,10 +259,9 @@ Public Class Form1
             If Not EventChosen = "" And IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen & "\" & EventChosen & ".txt") Then
                 Dim Answer As Integer = 0
                 If FirstLoad Then
-                    ' 7 is the value of DialogResult.No, so the first load skips the prompt and
-                    ' falls into the loading branch. When SavePrompt is False, Answer stays 0,
-                    ' which also reaches that branch.
-                    Answer = 7 'This triggers when the default template is loaded when the GUI is loaded.
+                    ' The first load skips the prompt and falls into the loading branch. When
+                    ' SavePrompt is False, Answer stays 0, which also reaches that branch.
+                    Answer = DialogResult.No 'This triggers when the default template is loaded when the GUI is loaded.
                 ElseIf SavePrompt Then
                     Answer = MessageBox.Show("Save Event before Loading?", "EasyVent Editor Super Perfect 2.0 by PelriLio", MessageBoxButtons.YesNoCancel) 'This ensures the User is urged to save an edited Event before loading a different one.
                 End If
@@ -791,9 +790,8 @@ Public Class Form1
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click 'This compiles an Event
         Dim Answer As Integer = 0
         If FirstLoad Then
-            ' As in Button3_Click, 7 equals DialogResult.No, so with FirstLoad True the compile
-            ' runs without a prompt.
-            Answer = 7 'This triggers when the default template is loaded when the GUI is loaded.
+            ' As in Button3_Click, with FirstLoad True the compile runs without a prompt.
+            Answer = DialogResult.No 'This triggers when the default template is loaded when the GUI is loaded.
         ElseIf SavePrompt Then
             Answer = MessageBox.Show("Save Event before Compiling?", "EasyVent Editor Super Perfect 2.0 by PelriLio", MessageBoxButtons.YesNoCancel)
         End If
@@ -1173,7 +1171,7 @@ Public Class Form1
             RichTextBox1.SelectionLength = TextToReplace.Length 'Sets the length of searchText as the selection length
         Else
             'This Block is triggered by both find and replace button clicks.
-            If SearchLoopCheck = 0 AndAlso MsgBox("You reached the end of your Event! Return to the beginning and continue your Find/Replace?", MsgBoxStyle.YesNo, "EasyVent Editor Super Perfect 2.0 by PelriLio") = 6 Then
+            If SearchLoopCheck = 0 AndAlso MsgBox("You reached the end of your Event! Return to the beginning and continue your Find/Replace?", MsgBoxStyle.YesNo, "EasyVent Editor Super Perfect 2.0 by PelriLio") = MsgBoxResult.Yes Then
                 EvaluationText = RichTextBox1.Text 'This is to get the new length of the document.
                 SearchLoopCheck = 1
                 SearchText(0, EvaluationText.Length, True, Form7.CheckBox1.Checked)

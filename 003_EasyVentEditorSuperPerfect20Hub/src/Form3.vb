@@ -95,7 +95,7 @@ Public Class Form3
                         If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory + "\Resources\TEST.EVT") Then
                             My.Computer.FileSystem.CopyFile(AppDomain.CurrentDomain.BaseDirectory + "TEST.EVT", AppDomain.CurrentDomain.BaseDirectory + "\Resources\TEST.EVT", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
                         End If
-                        Shell("""" & AppDomain.CurrentDomain.BaseDirectory & "Resources/Event_Decompiler_2.04.exe""", 0, True)
+                        Shell("""" & AppDomain.CurrentDomain.BaseDirectory & "Resources/Event_Decompiler_2.04.exe""", AppWinStyle.Hide, True)
                         ' Overwrite is on, so same-named files in the target folder are replaced,
                         ' which is what the prompt warns about. An empty DirectoryChosen moves the
                         ' output into Event Directories itself.
