@@ -1039,7 +1039,7 @@ Public Class Form1
                 Button12.PerformClick()
                 e.Handled = True
                 e.SuppressKeyPress = True
-            ElseIf e.KeyCode.ToString() = "E" OrElse e.KeyCode.ToString() = "E" Then
+            ElseIf e.KeyCode.ToString() = "E" OrElse e.KeyCode.ToString() = "e" Then
                 'This call compiles the Event in the Editor Window.
                 Button5.PerformClick()
                 e.Handled = True
