@@ -238,7 +238,7 @@ Public Class Form2
     ''' <summary>
     ''' KeyPreview is on, so these shortcuts reach the form before the focused control.
     ''' </summary>
-    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub Form2_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then
             If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "README.txt") = True Then
                 Form8.Show()
@@ -287,7 +287,7 @@ Public Class Form2
         End If
     End Sub
 
-    Private Sub Form1_KeyUp(sender As Object, e As KeyEventArgs) Handles MyBase.KeyUp
+    Private Sub Form2_KeyUp(sender As Object, e As KeyEventArgs) Handles MyBase.KeyUp
 
     End Sub
 

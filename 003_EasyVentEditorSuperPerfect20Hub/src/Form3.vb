@@ -120,7 +120,7 @@ Public Class Form3
         Me.Close()
     End Sub
 
-    Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then 'Load Readme
             If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory & "README.txt") Then
                 MsgBox("README not found!  Sorry!", vbOKOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio")
@@ -155,6 +155,6 @@ Public Class Form3
         End If
     End Sub
 
-    Private Sub Form1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub Form3_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
     End Sub
 End Class

@@ -112,7 +112,7 @@ Public Class Form4
     ''' KeyPreview is set, so the form receives these keys before the focused control. The shortcuts
     ''' match the button mnemonics.
     ''' </summary>
-    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form4_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             ' Form8 opens only when README.txt exists in the base folder.
             If File.Exists(AppDomain.CurrentDomain.BaseDirectory & "README.txt") Then
@@ -147,7 +147,7 @@ Public Class Form4
         End If
     End Sub
 
-    Private Sub Form1_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+    Private Sub Form4_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
 
     End Sub
 End Class

@@ -161,7 +161,7 @@ Public Class Form5
     ''' KeyPreview is set, so these keys reach the form before the focused control. F4 or Ctrl+L
     ''' closes the form, F5 or Ctrl+R refreshes both lists, and Ctrl+E compiles.
     ''' </summary>
-    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form5_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             If File.Exists(AppDomain.CurrentDomain.BaseDirectory & "README.txt") Then
                 Form8.Show()
@@ -196,7 +196,7 @@ Public Class Form5
             End If
         End If
     End Sub
-    Private Sub Form1_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+    Private Sub Form5_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click

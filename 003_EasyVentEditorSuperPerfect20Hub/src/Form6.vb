@@ -152,7 +152,7 @@ Public Class Form6
     ''' <summary>
     ''' Runs before the focused control because KeyPreview is set on the form.
     ''' </summary>
-    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form6_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             If File.Exists(AppDomain.CurrentDomain.BaseDirectory + "README.txt") Then
                 Form8.Show()
@@ -188,7 +188,7 @@ Public Class Form6
         End If
     End Sub
 
-    Private Sub Form1_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+    Private Sub Form6_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
 
     End Sub
 
