@@ -30,8 +30,8 @@ Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load 'This is triggered when the GUI is loaded.
         ' GetDirectories throws if the \Event Directories\ folder does not exist, so that folder
         ' must be present before start-up.
-        Dim AV As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\") 'This reads all directories from the \Event Directories\ folder
-        For Each Folder In AV
+        Dim Directories As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\") 'This reads all directories from the \Event Directories\ folder
+        For Each Folder In Directories
             ' GetFileName leaves only the folder name, whichever separator the returned paths use.
             Folder = IO.Path.GetFileName(Folder)
             ComboBox1.Items.Add(Folder)
@@ -153,23 +153,23 @@ Public Class Form1
 
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged 'This updates the Directory chosen
         DirectoryChosen = ComboBox1.SelectedItem.ToString() 'This sets the Directory chosen
-        Dim CheckDirectory As Boolean = True
+        Dim CheckEvent As Boolean = True
         ' Existence is checked again because the folder can be removed after the list was filled.
         If Not DirectoryChosen = "" And IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen) Then
             ComboBox2.Items.Clear() 'This clears the Event dropdown
             Dim EventFilters As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen)
-            Dim FBC As IO.FileInfo() = EventFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
-            Dim Fi As IO.FileInfo 'This is used to display the files in FBC
-            For Each Fi In FBC
+            Dim EventFiles As IO.FileInfo() = EventFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
+            Dim Fi As IO.FileInfo 'This is used to display the files in EventFiles
+            For Each Fi In EventFiles
                 ' Event names are stored without ".txt"; Button3_Click rebuilds the path by
                 ' appending ".txt".
                 Dim EventItem As String = Fi.Name.Replace(".txt", "")
-                ComboBox2.Items.Add(EventItem) 'This puts Files in FBC into the Event Dropdown
+                ComboBox2.Items.Add(EventItem) 'This puts Files in EventFiles into the Event Dropdown
                 If EventItem = EventChosen Then 'If the current Event on the dropdown matches the chosen Event, it stays.
-                    CheckDirectory = False
+                    CheckEvent = False
                 End If
             Next
-            If CheckDirectory Then 'If the Event stored in memory is no longer on the dropdown and is thus invalid, the Chosen Event variable is cleared to prevent conflicts!
+            If CheckEvent Then 'If the Event stored in memory is no longer on the dropdown and is thus invalid, the Chosen Event variable is cleared to prevent conflicts!
                 EventChosen = ""
             End If
         Else
@@ -194,8 +194,8 @@ Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click 'This refreshes the folders
         Dim CheckDirectory As Boolean = True
         ComboBox1.Items.Clear() 'Clears the Folder dropdown before refreshing the items
-        Dim AV As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\") 'This gets Event Folders
-        For Each Folder In AV
+        Dim Directories As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\") 'This gets Event Folders
+        For Each Folder In Directories
             Folder = IO.Path.GetFileName(Folder) 'This line gets rid of the fluff so the Folder can be read properly
             ComboBox1.Items.Add(Folder) 'This adds the Folder to the dropdown
             If Folder = DirectoryChosen Then
@@ -204,11 +204,11 @@ Public Class Form1
                 Dim Checker As Boolean = True
                 'The following code is to load event names so the directory's events automatically are populated in EVSP 2.0 upon opening.
                 Dim EventFilters As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen)
-                Dim FBC As IO.FileInfo() = EventFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
-                Dim Fi As IO.FileInfo 'THis is used to display the files in FBC
-                For Each Fi In FBC
+                Dim EventFiles As IO.FileInfo() = EventFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
+                Dim Fi As IO.FileInfo 'THis is used to display the files in EventFiles
+                For Each Fi In EventFiles
                     Dim EventItem As String = Fi.Name.Replace(".txt", "")
-                    ComboBox2.Items.Add(EventItem) 'This puts Files in FBC into the Event Dropdown
+                    ComboBox2.Items.Add(EventItem) 'This puts Files in EventFiles into the Event Dropdown
                     If EventItem = EventChosen Then 'This ensures that if the directory is refreshed and the currently chosen event is there, it is not reset.
                         Checker = False
                     End If
@@ -230,11 +230,11 @@ Public Class Form1
         Dim CheckEvent As Boolean = True
         If Not DirectoryChosen = "" And IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen) Then
             Dim EventFilters As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen)
-            Dim FBC As IO.FileInfo() = EventFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
-            Dim Fi As IO.FileInfo 'This is used to display the files in FBC
-            For Each Fi In FBC
+            Dim EventFiles As IO.FileInfo() = EventFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
+            Dim Fi As IO.FileInfo 'This is used to display the files in EventFiles
+            For Each Fi In EventFiles
                 Dim EventItem As String = Fi.Name.Replace(".txt", "")
-                ComboBox2.Items.Add(EventItem) 'This puts Files in FBC into the Event Dropdown
+                ComboBox2.Items.Add(EventItem) 'This puts Files in EventFiles into the Event Dropdown
                 If EventItem = EventChosen Then 'If the current Event on the dropdown matches the chosen Event, it stays.
                     CheckEvent = False
                 End If
@@ -536,9 +536,9 @@ Public Class Form1
                                 End If
                                 Dim GenericCommand As Boolean = False
                                 Dim ListFilters As New IO.DirectoryInfo(InstructionFolder)
-                                Dim FBC As IO.FileInfo() = ListFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
-                                Dim FastMatch As Boolean = False
-                                For Each Fi As IO.FileInfo In FBC
+                                Dim InstructionFiles As IO.FileInfo() = ListFilters.GetFiles("*.txt") 'This line filters only text files from the Directory
+                                Dim CommandFound As Boolean = False
+                                For Each Fi As IO.FileInfo In InstructionFiles
                                     ' Name lookups compare against the file name after its first
                                     ' four characters. Code lookups (containing "---") need the
                                     ' whole file name to match, e.g. "058 ---.txt". A name match
@@ -559,7 +559,7 @@ Public Class Form1
                                                 End If
                                                 'This segment handles if the Event Instruction is generic.
                                                 GenericCommand = True
-                                                FastMatch = True
+                                                CommandFound = True
                                                 Exit For
                                             Else
                                                 ' The loop continues after this message, so a later
@@ -577,7 +577,7 @@ Public Class Form1
                                                     CommandGuess = CommandGuess.Replace(" ", "") 'This eliminates space characters so the program can properly read it.
                                                 End If
                                                 GenericCommand = False
-                                                FastMatch = True
+                                                CommandFound = True
                                                 Exit For
                                             Else
                                                 ErrorText = ErrorText & "There is no Event Instruction File for Command " & CommandGuess & " On Line " & LineNumber.ToString & " suddenly went missing." & Environment.NewLine
@@ -587,7 +587,7 @@ Public Class Form1
                                 Next
                                 ' Without a match CommandGuess still holds the file name, so both
                                 ' suffixes are stripped for the message.
-                                If Not FastMatch Then
+                                If Not CommandFound Then
                                     ErrorText = ErrorText & "Command " & CommandGuess.Replace(" ---.txt", "").Replace(".txt", "") & " On Line " & LineNumber.ToString & " does not exist or Event Instruction File is missing." & Environment.NewLine
                                 Else
                                     ' The whole line, with spaces and comment removed, must be
