@@ -54,7 +54,7 @@ Public Class Form2
 
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
         DirectoryChosen = ComboBox1.SelectedItem.ToString
-        Dim DoNothing As Boolean = True
+        Dim ClearChoice As Boolean = True
         If Not DirectoryChosen = "" And IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen) = True Then
             ComboBox2.Items.Clear()
             Dim EventDirSearch As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen)
@@ -64,9 +64,9 @@ Public Class Form2
                 ComboBox2.Items.Add(EventInDir)
                 ' The remembered event is kept only if a file with that name exists in the newly
                 ' chosen folder.
-                If EventInDir = EventChosen Then DoNothing = False
+                If EventInDir = EventChosen Then ClearChoice = False
             Next
-            If DoNothing = True Then EventChosen = ""
+            If ClearChoice = True Then EventChosen = ""
         Else
             If DirectoryChosen = "" Then MsgBox("No Directory Chosen!", MsgBoxStyle.OkOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio") Else MsgBox("Directory Does Not Exist!", MsgBoxStyle.OkOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio")
             DirectoryChosen = ""
@@ -202,28 +202,28 @@ Public Class Form2
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ComboBox1.Items.Clear()
-        Dim DoNothing As Boolean = True
+        Dim ClearChoice As Boolean = True
         Dim Directories As String() = IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each Directory As String In Directories
             Directory = IO.Path.GetFileName(Directory)
             If Directory <> "Final Fantasy Tactics - PSX" And Directory <> "Final Fantasy Tactics - Complete" And Directory <> "Final Fantasy Tactics - The Lion War" Then ComboBox1.Items.Add(Directory)
-            If Directory = DirectoryChosen Then DoNothing = False
+            If Directory = DirectoryChosen Then ClearChoice = False
         Next
-        If DoNothing = True Then DirectoryChosen = ""
+        If ClearChoice = True Then DirectoryChosen = ""
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         ComboBox2.Items.Clear()
-        Dim DoNothing As Boolean = True
+        Dim ClearChoice As Boolean = True
         If Not DirectoryChosen = "" And IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen) = True Then
             Dim EventDirSearch As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\" & DirectoryChosen)
             Dim EventsInDirSearch As IO.FileInfo() = EventDirSearch.GetFiles("*.txt")
             For Each EventFile As IO.FileInfo In EventsInDirSearch
                 Dim EventInDir As String = EventFile.Name.Replace(".txt", "")
                 ComboBox2.Items.Add(EventInDir)
-                If EventInDir = EventChosen Then DoNothing = False
+                If EventInDir = EventChosen Then ClearChoice = False
             Next
-            If DoNothing = True Then EventChosen = ""
+            If ClearChoice = True Then EventChosen = ""
         Else
             If DirectoryChosen = "" Then MsgBox("No Directory Chosen!", MsgBoxStyle.OkOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio") Else MsgBox("Directory Does Not Exist!", MsgBoxStyle.OkOnly, "EasyVent Editor Super Perfect 2.0 by PelriLio")
             DirectoryChosen = ""

@@ -17,9 +17,9 @@ Public Class Form3
     Private Sub Form3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'Load Form Contents
         Dim folderPath As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\")
-        For Each folder As FileInfo In folderPath.GetFiles("*.EVT")
-            Dim FolderString As String = Path.GetFileNameWithoutExtension(folder.Name)
-            ComboBox1.Items.Add(FolderString)
+        For Each EVTFile As FileInfo In folderPath.GetFiles("*.EVT")
+            Dim EVTItem As String = Path.GetFileNameWithoutExtension(EVTFile.Name)
+            ComboBox1.Items.Add(EVTItem)
         Next
         Dim foldernames As String() = System.IO.Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each folder As String In foldernames
@@ -59,10 +59,10 @@ Public Class Form3
         ' Same rule as the folder refresh: EVTChosen survives only if its file is still listed.
         Dim clear As Boolean = True
         Dim folderPath As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\.EVT Directory\")
-        For Each folder As FileInfo In folderPath.GetFiles("*.EVT")
-            Dim FolderString As String = Path.GetFileNameWithoutExtension(folder.Name)
-            ComboBox1.Items.Add(FolderString)
-            If FolderString = EVTChosen Then
+        For Each EVTFile As FileInfo In folderPath.GetFiles("*.EVT")
+            Dim EVTItem As String = Path.GetFileNameWithoutExtension(EVTFile.Name)
+            ComboBox1.Items.Add(EVTItem)
+            If EVTItem = EVTChosen Then
                 clear = False
             End If
         Next

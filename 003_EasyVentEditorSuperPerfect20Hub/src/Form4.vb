@@ -46,20 +46,20 @@ Public Class Form4
                     ' Compiling only goes ahead when EventConsistency returns False. Otherwise the
                     ' form closes without touching any file.
                     If Not Form1.EventConsistency("", "", "") Then
-                        Dim D1 As Boolean = False
+                        Dim CommentFix As Boolean = False
                         ' Lines containing "Text(x" are commented out only in the saved event.txt.
-                        ' D1 records that this happened so the editor text can be restored after
-                        ' saving.
+                        ' CommentFix records that this happened so the editor text can be restored
+                        ' after saving.
                         If Form1.RichTextBox1.Text.Contains("Text(x") Then
                             Form1.RichTextBox1.Text = Form1.RichTextBox1.Text.Replace("Text(x", "//Text(x")
-                            D1 = True
+                            CommentFix = True
                         End If
                         Form1.RichTextBox1.SaveFile(AppDomain.CurrentDomain.BaseDirectory & "\Resources\event.txt", RichTextBoxStreamType.PlainText)
                         ' Puts the editor text back after the save, so the user never sees the
                         ' commented-out lines.
-                        If D1 = True And Form1.RichTextBox1.Text.Contains("//Text(x") Then
+                        If CommentFix = True And Form1.RichTextBox1.Text.Contains("//Text(x") Then
                             Form1.RichTextBox1.Text = Form1.RichTextBox1.Text.Replace("//Text(x", "Text(x")
-                            D1 = True
+                            CommentFix = True
                         End If
                         ' The chosen file is copied to TEST.EVT in the base folder. It is copied
                         ' into Resources only if no TEST.EVT is there yet.

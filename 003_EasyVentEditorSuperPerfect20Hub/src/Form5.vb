@@ -28,8 +28,8 @@ Public Class Form5
         Dim di() As String = Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each Directory In di
             ' Keeps only the folder name of the full path.
-            Dim Directory2 = IO.Path.GetFileName(Directory)
-            ComboBox2.Items.Add(Directory2)
+            Dim Folder = IO.Path.GetFileName(Directory)
+            ComboBox2.Items.Add(Folder)
         Next
     End Sub
 
@@ -41,9 +41,9 @@ Public Class Form5
         Dim EventSearch As Boolean = True
         Dim di() As String = Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory & "\Event Directories\")
         For Each Directory In di
-            Dim Directory2 = IO.Path.GetFileName(Directory)
-            ComboBox2.Items.Add(Directory2)
-            If Directory2 = DirectoryChosen Then EventSearch = False
+            Dim Folder = IO.Path.GetFileName(Directory)
+            ComboBox2.Items.Add(Folder)
+            If Folder = DirectoryChosen Then EventSearch = False
         Next
         If EventSearch = True Then DirectoryChosen = ""
     End Sub
