@@ -95,7 +95,7 @@ Public Class Form1
                         ' never matched. Spaces are removed before the prefix test, so
                         ' "Offset (x00" also matches; offsetLine keeps the line as written
                         ' for the replacement below.
-                        If Not offsetString.ToString.StartsWith("//") Then
+                        If Not offsetString.StartsWith("//") Then
                             If offsetString.Contains(" ") Then
                                 offsetString = offsetString.Replace(" ", "")
                             End If
@@ -118,7 +118,7 @@ Public Class Form1
                         Else
                             writeNumber = writeNumber * 10240
                         End If
-                        eventNumber = Convert.ToString(Hex(writeNumber))
+                        eventNumber = Hex(writeNumber)
                         ' Hex gives no leading zeros, so it is padded to eight digits.
                         ' Three decimal digits give at most 999 * 10240, which is under
                         ' 16^6, so the padding always runs.
@@ -154,7 +154,7 @@ Public Class Form1
                     For Each line As String In RichTextBox1.Lines
                         offsetString = line
                         offsetLine = line
-                        If Not offsetString.ToString.StartsWith("//") Then
+                        If Not offsetString.StartsWith("//") Then
                             If offsetString.Contains(" ") Then
                                 offsetString = offsetString.Replace(" ", "")
                             End If
@@ -171,7 +171,7 @@ Public Class Form1
                         Else
                             writeNumber = writeNumber * 10240
                         End If
-                        eventNumber = Convert.ToString(Hex(writeNumber))
+                        eventNumber = Hex(writeNumber)
                         Do Until eventNumber.Length >= 8
                             eventNumber = "0" + eventNumber
                         Loop
@@ -201,7 +201,7 @@ Public Class Form1
                         For Each line As String In RichTextBox1.Lines
                             offsetString = line
                             offsetLine = line
-                            If Not offsetString.ToString.StartsWith("//") Then
+                            If Not offsetString.StartsWith("//") Then
                                 If offsetString.Contains(" ") Then
                                     offsetString = offsetString.Replace(" ", "")
                                 End If
@@ -216,7 +216,7 @@ Public Class Form1
                             ' This branch always multiplies by 8192 whatever CheckBox1 says, and
                             ' it closes the form once all files are written.
                             writeNumber = writeNumber * 8192
-                            eventNumber = Convert.ToString(Hex(writeNumber))
+                            eventNumber = Hex(writeNumber)
                             Do Until eventNumber.Length >= 8
                                 eventNumber = "0" + eventNumber
                             Loop

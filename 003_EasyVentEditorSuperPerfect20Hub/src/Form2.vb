@@ -90,7 +90,7 @@ Public Class Form2
                         EventOffset = line
                         ' Lines starting with "//" are skipped. This test runs before spaces are
                         ' removed, so a line with spaces before "//" is still checked.
-                        If EventOffset.ToString.StartsWith("//") = False Then
+                        If EventOffset.StartsWith("//") = False Then
                             If EventOffset.Contains(" ") Then
                                 EventOffset = EventOffset.Replace(" ", "")
                             End If
