@@ -4,21 +4,19 @@ Public Class Form1
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
         ' The text of the selected item plus ".txt" must name an existing file. The main folder is
         ' tried first and the Resources folder second, the same order the list is built in.
-        Dim HelpFileString As String = AppDomain.CurrentDomain.BaseDirectory + "Source Files\Event Instruction List\" + (ComboBox1.SelectedItem).ToString + ".txt"
-        If File.Exists((HelpFileString).ToString) Then
+        Dim HelpFileString As String = AppDomain.CurrentDomain.BaseDirectory + "Source Files\Event Instruction List\" + ComboBox1.SelectedItem.ToString + ".txt"
+        If File.Exists(HelpFileString) Then
             Dim SR As New StreamReader(HelpFileString)
-            Dim TD As String = SR.ReadToEnd
+            RichTextBox1.Text = SR.ReadToEnd
             SR.Close()
-            RichTextBox1.Text = TD
         Else
             ' This fallback is checked per file, so an item listed from one folder can still be
             ' read from the other.
-            Dim HelpFileStringAlt As String = AppDomain.CurrentDomain.BaseDirectory + "Resources\Source Files\Event Instruction List\" + (ComboBox1.SelectedItem).ToString + ".txt"
-            If File.Exists((HelpFileStringAlt).ToString) Then
+            Dim HelpFileStringAlt As String = AppDomain.CurrentDomain.BaseDirectory + "Resources\Source Files\Event Instruction List\" + ComboBox1.SelectedItem.ToString + ".txt"
+            If File.Exists(HelpFileStringAlt) Then
                 Dim SR As New StreamReader(HelpFileStringAlt)
-                Dim TD As String = SR.ReadToEnd
+                RichTextBox1.Text = SR.ReadToEnd
                 SR.Close()
-                RichTextBox1.Text = TD
             Else
                 RichTextBox1.Text = "Help File Not Found!"
             End If
@@ -36,10 +34,10 @@ Public Class Form1
             For Each file In files
                 ' The extension is dropped whatever its case, so "Move.txt" becomes "Move", which
                 ' the selection handler turns back into the same path.
-                Dim rev = Path.GetFileNameWithoutExtension(file.Name)
+                Dim InstructionName = Path.GetFileNameWithoutExtension(file.Name)
                 ' The size table file sits in the same folder but is kept out of the list.
-                If Not rev = "XXX Event Instruction Size Table" Then
-                    ComboBox1.Items.Add(rev)
+                If Not InstructionName = "XXX Event Instruction Size Table" Then
+                    ComboBox1.Items.Add(InstructionName)
                 End If
             Next
             RichTextBox1.Text = "Choose an Event Instruction from the Dropdown Menu and any existing Help Information for it will be displayed here."
@@ -49,9 +47,9 @@ Public Class Form1
                 Dim files() As FileInfo = scandirectoryalt.GetFiles("*.txt")
                 Dim file As FileInfo
                 For Each file In files
-                    Dim rev = Path.GetFileNameWithoutExtension(file.Name)
-                    If Not rev = "XXX Event Instruction Size Table" Then
-                        ComboBox1.Items.Add(rev)
+                    Dim InstructionName = Path.GetFileNameWithoutExtension(file.Name)
+                    If Not InstructionName = "XXX Event Instruction Size Table" Then
+                        ComboBox1.Items.Add(InstructionName)
                     End If
                 Next
                 RichTextBox1.Text = "Choose an Event Instruction from the Dropdown Menu and any existing Help Information for it will be displayed here."
@@ -70,9 +68,9 @@ Public Class Form1
             Dim files() As FileInfo = scandirectory.GetFiles("*.txt")
             Dim file As FileInfo
             For Each file In files
-                Dim rev = Path.GetFileNameWithoutExtension(file.Name)
-                If Not rev = "XXX Event Instruction Size Table" Then
-                    ComboBox1.Items.Add(rev)
+                Dim InstructionName = Path.GetFileNameWithoutExtension(file.Name)
+                If Not InstructionName = "XXX Event Instruction Size Table" Then
+                    ComboBox1.Items.Add(InstructionName)
                 End If
             Next
             RichTextBox1.Text = "Choose an Event Instruction from the Dropdown Menu and any existing Help Information for it will be displayed here."
@@ -82,9 +80,9 @@ Public Class Form1
                 Dim files() As FileInfo = scandirectoryalt.GetFiles("*.txt")
                 Dim file As FileInfo
                 For Each file In files
-                    Dim rev = Path.GetFileNameWithoutExtension(file.Name)
-                    If Not rev = "XXX Event Instruction Size Table" Then
-                        ComboBox1.Items.Add(rev)
+                    Dim InstructionName = Path.GetFileNameWithoutExtension(file.Name)
+                    If Not InstructionName = "XXX Event Instruction Size Table" Then
+                        ComboBox1.Items.Add(InstructionName)
                     End If
                 Next
                 RichTextBox1.Text = "Choose an Event Instruction from the Dropdown Menu and any existing Help Information for it will be displayed here."
@@ -115,11 +113,11 @@ Public Class Form1
     Private Sub Form1_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         ' This requires Control alone, so Ctrl+Shift+R does not match.
         If e.Modifiers = Keys.Control Then
-            If (e.KeyCode).ToString = "R" OrElse (e.KeyCode).ToString = "r" Then
+            If e.KeyCode.ToString = "R" OrElse e.KeyCode.ToString = "r" Then
                 Button1.PerformClick()
                 e.Handled = True
                 e.SuppressKeyPress = True
-            ElseIf (e.KeyCode).ToString = "L" OrElse (e.KeyCode).ToString = "l" Then
+            ElseIf e.KeyCode.ToString = "L" OrElse e.KeyCode.ToString = "l" Then
                 Me.Close()
                 e.Handled = True
                 e.SuppressKeyPress = True
